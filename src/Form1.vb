@@ -15,7 +15,7 @@ Partial Public Class Form1
 
 
     'Tabstop für Tab-Reihenfolge einstellen:
-    Private tabManager As Class1_GroupBoxTabStopManager
+    Private tabManager As TabManager
 
     ''' <summary>
     ''' Like every reference field, each DataTable is Nothing until it is assigned, so rows, columns

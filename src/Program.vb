@@ -12,8 +12,8 @@ Module Program
         Application.SetCompatibleTextRenderingDefault(False)
         ' 1. Lizenzprüfung
         Try
-            If File.Exists(LicensePath) Then
-                Dim licenseToken As String = File.ReadAllText(LicensePath, System.Text.Encoding.UTF8).Trim()
+            If File.Exists(LicenseManager.LicensePath) Then
+                Dim licenseToken As String = File.ReadAllText(LicenseManager.LicensePath, System.Text.Encoding.UTF8).Trim()
                 Dim bindResult = BindLicenseKey(licenseToken)
                 If bindResult.Item1 Then
                     MessageBox.Show(bindResult.Item2, "Lizenz", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -48,8 +48,8 @@ Module Program
                     Dim licensed As Boolean = False
                     Using activateForm As New Form2()
                         If activateForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                            If File.Exists(LicensePath) Then
-                                Dim bindResultNow = BindLicenseKey(File.ReadAllText(LicensePath, System.Text.Encoding.UTF8).Trim())
+                            If File.Exists(LicenseManager.LicensePath) Then
+                                Dim bindResultNow = BindLicenseKey(File.ReadAllText(LicenseManager.LicensePath, System.Text.Encoding.UTF8).Trim())
                                 If bindResultNow.Item1 Then
                                     licensed = True
                                     MessageBox.Show(bindResultNow.Item2, "Lizenz", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -83,8 +83,8 @@ Module Program
                     Dim licensed As Boolean = False
                     Using activateForm As New Form2()
                         If activateForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                            If File.Exists(LicensePath) Then
-                                Dim bindResultNow = BindLicenseKey(File.ReadAllText(LicensePath, System.Text.Encoding.UTF8).Trim())
+                            If File.Exists(LicenseManager.LicensePath) Then
+                                Dim bindResultNow = BindLicenseKey(File.ReadAllText(LicenseManager.LicensePath, System.Text.Encoding.UTF8).Trim())
                                 If bindResultNow.Item1 Then
                                     licensed = True
                                     MessageBox.Show(bindResultNow.Item2, "Lizenz", MessageBoxButtons.OK, MessageBoxIcon.Information)

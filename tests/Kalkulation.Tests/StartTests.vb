@@ -1,0 +1,54 @@
+Imports System.Text
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub Hauptfenster_schreibt_Standardwerte_und_zeigt_den_Startzustand()
+        Using form = NeuesHauptfenster()
+            Dim zeilen = File.ReadAllLines(StandardwertePfad())
+            Assert.Equal(31, zeilen.Length)
+            Assert.Equal("Vorsteuer=" & 8.1D.ToString(), zeilen(0))
+            Assert.Contains("Schreiner_Berufsarbeiter=111", zeilen)
+
+            Assert.Equal(14, form.ComboBox1_Std_Ansätze.Items.Count)
+            Assert.Equal("Schreiner_Berufsarbeiter", form.ComboBox1_Std_Ansätze.Text)
+            Assert.Equal("111", form.txtStdAnsatz.Text)
+            Assert.Equal("Lernende_4LJ", form.ComboBox1_zweiteArbeitskraft.Items(0))
+            Assert.Equal(9, form.ComboBox1_Fahrzeuge_Spesen.Items.Count)
+            Assert.Equal(8.1D.ToString("N2"), form.txtVorsteuer.Text)
+            Assert.Equal("50", form.txtGemeinkostenZuschlag.Text)
+            Assert.Equal("10", form.txtRisiko_Gewinn_Zuschlag.Text)
+            For Each summe In {form.txtEinstandswert, form.txtNettoerlös, form.txtArbeitskostenTotal, form.txtNettoVerkaufswert, form.txtBruttoVerkaufspreis}
+                Assert.Equal(0D.ToString("N2"), summe.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Lizenzschluessel_ohne_passende_Signatur_wird_abgelehnt()
+        Assert.False(LicenseManager.ValidateLicenseKey("").Item1)
+        Assert.Equal("Ungültiger Key: Trenner '.' fehlt.", LicenseManager.ValidateLicenseKey("ohnePunkt").Item2)
+
+        Dim payload = Convert.ToBase64String(Encoding.UTF8.GetBytes("{""Duration"":""unlimited""}"))
+        Dim falsch = LicenseManager.ValidateLicenseKey(payload & "." & Convert.ToBase64String(New Byte(31) {}))
+        Assert.False(falsch.Item1)
+        Assert.Equal("Lizenzsignatur ungültig.", falsch.Item2)
+    End Sub
+
+    <Fact>
+    Public Sub Erster_Start_beginnt_eine_Testversion_von_einem_Monat()
+        ' A trial file of this machine is put aside and restored, so the test changes no trial.
+        Dim beiseite = LicenseManager.TrialInfoPath & ".test"
+        If File.Exists(LicenseManager.TrialInfoPath) Then File.Move(LicenseManager.TrialInfoPath, beiseite)
+        Try
+            Dim ergebnis = LicenseManager.IsTrialValid()
+            Assert.True(ergebnis.Item1)
+            Assert.True(File.Exists(LicenseManager.TrialInfoPath))
+            Assert.Contains("gültig bis " & DateTime.UtcNow.AddMonths(1).ToLocalTime().ToString("D"), ergebnis.Item2)
+            Assert.True(LicenseManager.IsTrialValid().Item1)
+        Finally
+            File.Delete(LicenseManager.TrialInfoPath)
+            If File.Exists(beiseite) Then File.Move(beiseite, LicenseManager.TrialInfoPath)
+        End Try
+    End Sub
+End Class
