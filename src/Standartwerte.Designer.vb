@@ -45,8 +45,6 @@ Partial Class Standartwerte
         '
         'Standartwerte
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(9.0!, 20.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(500, 625)
         Me.Controls.Add(Me.btSpeichern)
         Me.Controls.Add(Me.Panel1)

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Text
 
 Public Class StartTests
@@ -33,6 +34,35 @@ Public Class StartTests
         Dim falsch = LicenseManager.ValidateLicenseKey(payload & "." & Convert.ToBase64String(New Byte(31) {}))
         Assert.False(falsch.Item1)
         Assert.Equal("Lizenzsignatur ungültig.", falsch.Item2)
+    End Sub
+
+    <Fact>
+    Public Sub Lizenzdialog_verlangt_eine_Datei_und_lehnt_eine_unsignierte_ab()
+        Dim datei = Path.Combine(Path.GetTempPath(), "unsigniert.lic")
+        File.WriteAllText(datei, Convert.ToBase64String(Encoding.UTF8.GetBytes("{""Duration"":""unlimited""}")) & "." & Convert.ToBase64String(New Byte(31) {}))
+        Using dialog As New Form2()
+            dialog.Show()
+            Dim meldungen = Antworte("OK")
+            dialog.btLicenseEingabe2.PerformClick()
+            Assert.Equal("Hinweis", meldungen.Single().Split(":"c)(0))
+
+            meldungen = Antworte("OK")
+            Antworte("Open", datei)
+            dialog.btnOpenLicense2.PerformClick()
+            Assert.Equal("Lizenzprüfung", meldungen.Single().Split(":"c)(0))
+            Assert.Equal("", dialog.txtLicense.Text)
+        End Using
+        File.Delete(datei)
+    End Sub
+
+    <Fact>
+    Public Sub Tab_kreist_in_der_angeklickten_GroupBox()
+        Using form = NeuesHauptfenster()
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.GroupBox1_Kunden_Informationen, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            form.txt_Objekt.Select()
+            GetType(Form1).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New Message(), Keys.Tab})
+            Assert.Same(form.txt_Name, form.ActiveControl)
+        End Using
     End Sub
 
     <Fact>
