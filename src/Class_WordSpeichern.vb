@@ -37,9 +37,9 @@ Public Class Class_WordSpeichern
                 saveDialog.InitialDirectory = targetFolderPath
                 saveDialog.FileName = defaultFileName
                 saveDialog.Filter = "Word-Dokumente (*.docx)|*.docx"
-                ' Cancelling returns before Word is started, so no Word instance is created. The
-                ' folder above already exists by then.
-                If saveDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+                ' Cancelling leaves before Word is started, so no Word instance is created, and the
+                ' caller keeps the costing on screen. The folder above already exists by then.
+                If saveDialog.ShowDialog() <> DialogResult.OK Then Throw New OperationCanceledException()
                 saveFilePath = saveDialog.FileName
             End Using
 

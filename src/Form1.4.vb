@@ -184,6 +184,8 @@ Partial Public Class Form1
 
             LadeDaten()
 
+        Catch ex As OperationCanceledException
+            ' Speichern abgebrochen: die Eingaben bleiben.
         Catch ex As Exception
             MessageBox.Show("Fehler beim Speichern der Vorkalkulation: " & ex.Message, "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
 

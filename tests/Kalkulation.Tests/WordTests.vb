@@ -44,4 +44,18 @@ Public Class WordTests
         End Using
         File.Delete(datei)
     End Sub
+
+    <Fact>
+    Public Sub Abgebrochenes_Speichern_behaelt_die_Eingaben()
+        Using form = NeuesHauptfenster()
+            form.txt_Name.Text = "Muster"
+            form.txtEinkaufspreis.Text = "100"
+            form.btMaterial_Eingabe.PerformClick()
+
+            Antworte("Cancel")
+            form.bt_SpeichernVorkalkulation.PerformClick()
+            Assert.Equal("Muster", form.txt_Name.Text)
+            Assert.Equal(1, DirectCast(form.DataGridView1_Einkaufskalkulation.DataSource, DataTable).Rows.Count)
+        End Using
+    End Sub
 End Class
