@@ -61,9 +61,9 @@ Public Class Class_Berechnungen
         txtArbeitsaufwandGesammt.Text = berechnung.ArbeitskostenTotal.ToString("N2")
 
 
-        ' CDec uses the current culture. An empty or non-numeric cash discount, discount or VAT
-        ' field throws here instead of being treated as 0.
-        Dim verkaufspreis As Class_VerkausBerechnungsErbebnis = Class_PreisBerechner.BerechneVerkaufspreis(CDec(txtNettoerlös.Text), CDec(txtSkontoZuschlag.Text), CDec(txtRabattZuschlag.Text), CDec(txtMwStZuschlag.Text))
+        ' An empty or non-numeric cash discount, discount or VAT field counts as 0, like the
+        ' fields above.
+        Dim verkaufspreis As Class_VerkausBerechnungsErbebnis = Class_PreisBerechner.BerechneVerkaufspreis(CDec(txtNettoerlös.Text), ParseDecimalOrZero(txtSkontoZuschlag.Text), ParseDecimalOrZero(txtRabattZuschlag.Text), ParseDecimalOrZero(txtMwStZuschlag.Text))
         txtVerkaufspreisexlMwSt.Text = verkaufspreis.Verkaufspreis_exkl_MwSt.ToString("N2")
         txtVerkaufspreis_inkl_MwSt.Text = verkaufspreis.Verkaufspreis_inkl_MwSt.ToString("N2")
         ' This overwrites the value written above with the displayed net-proceeds text, so both

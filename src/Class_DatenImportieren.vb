@@ -59,8 +59,9 @@ Public Class Class_DatenImportieren
                     Dim pattern = System.Text.RegularExpressions.Regex.Escape(key) & ".*?(\d+([.,]\d+)?)\s*%"
                     Dim m = System.Text.RegularExpressions.Regex.Match(txt, pattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     If m.Success Then
-                        ' A decimal comma becomes a point, for example "12,5" becomes "12.5".
-                        Dim val = m.Groups(1).Value.Replace(",", ".")
+                        ' A decimal comma or point is read alike and written in the current
+                        ' culture, for example "12,5" becomes "12.5" under an invariant culture.
+                        Dim val = Decimal.Parse(m.Groups(1).Value.Replace(",", "."), Globalization.CultureInfo.InvariantCulture).ToString()
                         ' Searching all children also finds textboxes inside containers. Names
                         ' that are not found, or controls that are not TextBoxes, are skipped
                         ' without a message.
@@ -74,9 +75,9 @@ Public Class Class_DatenImportieren
                 ' 2. Rabatt Zuschlag bzw. Skonto Zuschlag als Prozentzahlen in die Textboxen übernehmen
                 Dim rMatch = System.Text.RegularExpressions.Regex.Match(txt, "Rabatt Zuschlag:\s*'([\d.,]+)'", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                 ' The value must be in single quotes, for example Rabatt Zuschlag: '3,5' gives
-                ' "3.5".
+                ' "3,5" under de-DE and "3.5" under an invariant culture.
                 If rMatch.Success Then
-                    Dim val = rMatch.Groups(1).Value.Replace(",", ".")
+                    Dim val = Decimal.Parse(rMatch.Groups(1).Value.Replace(",", "."), Globalization.CultureInfo.InvariantCulture).ToString()
                     Dim ctrl = form.Controls.Find("txtRabattZuschlag", True)
                     If ctrl.Length > 0 AndAlso TypeOf ctrl(0) Is TextBox Then
                         DirectCast(ctrl(0), TextBox).Text = val
@@ -85,7 +86,7 @@ Public Class Class_DatenImportieren
 
                 Dim sMatch = System.Text.RegularExpressions.Regex.Match(txt, "Skonto Zuschlag:\s*'([\d.,]+)'", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                 If sMatch.Success Then
-                    Dim val = sMatch.Groups(1).Value.Replace(",", ".")
+                    Dim val = Decimal.Parse(sMatch.Groups(1).Value.Replace(",", "."), Globalization.CultureInfo.InvariantCulture).ToString()
                     Dim ctrl = form.Controls.Find("txtSkontoZuschlag", True)
                     If ctrl.Length > 0 AndAlso TypeOf ctrl(0) Is TextBox Then
                         DirectCast(ctrl(0), TextBox).Text = val

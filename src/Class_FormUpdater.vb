@@ -165,10 +165,9 @@ Public Class Class_FormUpdater
             ComboBox1_Std_Ansätze.Items.AddRange(liste_combobox1_std_ansätze.ToArray)
             Dim StandardKey As String
             StandardKey = "Schreiner_Berufsarbeiter"
-            If ComboBox1_Std_Ansätze.Items.Contains(StandardKey) Then
+            ' A key whose value is no number is not in werteDict and leaves the box empty.
+            If ComboBox1_Std_Ansätze.Items.Contains(StandardKey) AndAlso werteDict.ContainsKey(StandardKey) Then
                 ComboBox1_Std_Ansätze.SelectedItem = StandardKey
-                ' The file must give this key a numeric value, since the indexer throws
-                ' KeyNotFoundException when werteDict lacks it.
                 txtStdAnsatz.Text = werteDict(StandardKey).ToString(CultureInfo.InvariantCulture)
             Else
                 txtStdAnsatz.Clear()

@@ -34,8 +34,8 @@ Public Class Class_RowToFormMapper
             rabattProzent = rabattProzent * -1
         End If
 
-        ' Skonto-Prozent
-        Dim betrag_mit_vorsteuer_Skonto = kaufpreis + vorsteuer
+        ' Skonto-Prozent: Berechne takes Skonto from the price after Rabatt (rabatt is negative).
+        Dim betrag_mit_vorsteuer_Skonto = kaufpreis + vorsteuer + rabatt
         Dim skontoProzent As Decimal = 0
         If betrag_mit_vorsteuer_Skonto <> 0 Then
             skontoProzent = (skonto / betrag_mit_vorsteuer_Skonto) * 100

@@ -182,10 +182,10 @@ Partial Public Class Form1
 
                 ' Standardauswahl und Anzeige
                 Dim defaultKey = "Schreiner_Berufsarbeiter"
-                If ComboBox1_Std_Ansätze.Items.Contains(defaultKey) Then
+                If ComboBox1_Std_Ansätze.Items.Contains(defaultKey) AndAlso regieWerte.ContainsKey(defaultKey) Then
                     ' Setting SelectedItem raises SelectedIndexChanged, which writes the rate as
                     ' "N2". The next line then overwrites it with the unformatted value, for
-                    ' example "111".
+                    ' example "111". A rate that did not parse leaves the box empty.
                     ComboBox1_Std_Ansätze.SelectedItem = defaultKey
                     txtStdAnsatz.Text = regieWerte(defaultKey).ToString(Globalization.CultureInfo.CurrentCulture)
                 Else

@@ -61,14 +61,13 @@ Partial Public Class Form1
             Me.txtNettoerlösGesammt.Text = gesamtVerkaeufe.NettoErloes.ToString("N2")
             Me.txtArbeitsaufwandGesammt.Text = gesamtVerkaeufe.ArbeitskostenTotal.ToString("N2")
 
-            ' CDec converts with the current culture. An empty or non-numeric discount, rebate or
-            ' VAT field throws here, and this method does not catch it.
+            ' An empty or non-numeric discount, rebate or VAT field counts as 0 %.
             Dim Verkaufspreis As Class_VerkausBerechnungsErbebnis =
         Class_PreisBerechner.BerechneVerkaufspreis(
             CDec(Me.txtNettoerlös.Text),
-            CDec(Me.txtSkontoZuschlag.Text),
-            CDec(Me.txtRabattZuschlag.Text),
-            CDec(Me.txtMwStZuschlag.Text)
+            ParseDecimalOrZero(Me.txtSkontoZuschlag.Text),
+            ParseDecimalOrZero(Me.txtRabattZuschlag.Text),
+            ParseDecimalOrZero(Me.txtMwStZuschlag.Text)
         )
             Me.txtVerkaufspreisexlMwSt.Text = Verkaufspreis.Verkaufspreis_exkl_MwSt.ToString("N2")
             Me.txtVerkaufspreis_inkl_MwSt.Text = Verkaufspreis.Verkaufspreis_inkl_MwSt.ToString("N2")
@@ -115,9 +114,9 @@ Partial Public Class Form1
             Dim Verkaufspreis As Class_VerkausBerechnungsErbebnis =
         Class_PreisBerechner.BerechneVerkaufspreis(
             CDec(Me.txtNettoerlös.Text),
-            CDec(Me.txtSkontoZuschlag.Text),
-            CDec(Me.txtRabattZuschlag.Text),
-            CDec(Me.txtMwStZuschlag.Text)
+            ParseDecimalOrZero(Me.txtSkontoZuschlag.Text),
+            ParseDecimalOrZero(Me.txtRabattZuschlag.Text),
+            ParseDecimalOrZero(Me.txtMwStZuschlag.Text)
         )
             Me.txtVerkaufspreisexlMwSt.Text = Verkaufspreis.Verkaufspreis_exkl_MwSt.ToString("N2")
             Me.txtVerkaufspreis_inkl_MwSt.Text = Verkaufspreis.Verkaufspreis_inkl_MwSt.ToString("N2")

@@ -224,20 +224,20 @@ Partial Public Class Form1
                     Next
                     DataGridView1_Arbeitsaufwand.DataSource = sortedAufwand
 
-                    ' Normalises the imported values to two decimals in invariant format before
-                    ' the full recalculation, e.g. 1234.5 becomes "1,234.50".
-                    txtEinstandswert.Text = ParseDecimalOrZero(txtEinstandswert.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtGemeinkostenZuschlag.Text = ParseDecimalOrZero(txtGemeinkostenZuschlag.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtRisiko_Gewinn_Zuschlag.Text = ParseDecimalOrZero(txtRisiko_Gewinn_Zuschlag.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtRZuschlagGesammt.Text = ParseDecimalOrZero(txtRZuschlagGesammt.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtSZuschlagGesammt.Text = ParseDecimalOrZero(txtSZuschlagGesammt.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtMwStZuschlagVerkauf.Text = ParseDecimalOrZero(txtMwStZuschlagVerkauf.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtRabattZuschlagGesammt.Text = ParseDecimalOrZero(txtRabattZuschlagGesammt.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtRabattierterNettoPreisZuschlag.Text = ParseDecimalOrZero(txtRabattierterNettoPreisZuschlag.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtSkontoZuschlagGesammt.Text = ParseDecimalOrZero(txtSkontoZuschlagGesammt.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtListenpreis.Text = ParseDecimalOrZero(txtListenpreis.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtMwStZuschlagGesammt.Text = ParseDecimalOrZero(txtMwStZuschlagGesammt.Text).ToString("N2", CultureInfo.InvariantCulture)
-                    txtBruttoVerkaufspreis.Text = ParseDecimalOrZero(txtBruttoVerkaufspreis.Text).ToString("N2", CultureInfo.InvariantCulture)
+                    ' Normalises the imported values to two decimals in the current culture before
+                    ' the full recalculation, e.g. 1234.5 becomes "1.234,50" under de-DE.
+                    txtEinstandswert.Text = ParseDecimalOrZero(txtEinstandswert.Text).ToString("N2")
+                    txtGemeinkostenZuschlag.Text = ParseDecimalOrZero(txtGemeinkostenZuschlag.Text).ToString("N2")
+                    txtRisiko_Gewinn_Zuschlag.Text = ParseDecimalOrZero(txtRisiko_Gewinn_Zuschlag.Text).ToString("N2")
+                    txtRZuschlagGesammt.Text = ParseDecimalOrZero(txtRZuschlagGesammt.Text).ToString("N2")
+                    txtSZuschlagGesammt.Text = ParseDecimalOrZero(txtSZuschlagGesammt.Text).ToString("N2")
+                    txtMwStZuschlagVerkauf.Text = ParseDecimalOrZero(txtMwStZuschlagVerkauf.Text).ToString("N2")
+                    txtRabattZuschlagGesammt.Text = ParseDecimalOrZero(txtRabattZuschlagGesammt.Text).ToString("N2")
+                    txtRabattierterNettoPreisZuschlag.Text = ParseDecimalOrZero(txtRabattierterNettoPreisZuschlag.Text).ToString("N2")
+                    txtSkontoZuschlagGesammt.Text = ParseDecimalOrZero(txtSkontoZuschlagGesammt.Text).ToString("N2")
+                    txtListenpreis.Text = ParseDecimalOrZero(txtListenpreis.Text).ToString("N2")
+                    txtMwStZuschlagGesammt.Text = ParseDecimalOrZero(txtMwStZuschlagGesammt.Text).ToString("N2")
+                    txtBruttoVerkaufspreis.Text = ParseDecimalOrZero(txtBruttoVerkaufspreis.Text).ToString("N2")
 
                     ' Aufruf der Berechnungsfunktion nach dem Import
                     Class_Berechnungen.BerechneAlleWerte(

@@ -10,7 +10,8 @@ Public Class LoadingForm
         Me.StartPosition = FormStartPosition.CenterScreen
         Me.Text = "Bitte warten..."
         Me.Width = 300
-        Me.Height = 100
+        ' The inner height, so the progress bar at 60 stays visible below the title bar.
+        Me.ClientSize = New Size(Me.ClientSize.Width, 100)
 
         ' Beschriftung hinzufügen
         Dim label As New Label()

@@ -23,9 +23,9 @@ Public Module TextBoxHelper
         Dim cleaned As String = txt.Text.Trim()
         If String.IsNullOrEmpty(cleaned) Then Return 0D
 
-        ' Every dot counts as a thousands separator and the comma as decimal point, so "1.234,56"
-        ' becomes "1234.56".
-        cleaned = cleaned.Replace(".", "").Replace(",", ".")
+        ' The current culture's group separator is dropped and its decimal separator becomes a
+        ' point, as SetzeDecimal wrote it; under de-DE "1.234,56" becomes "1234.56".
+        cleaned = cleaned.Replace(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "").Replace(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, ".")
 
         Dim result As Decimal
         If Decimal.TryParse(cleaned, Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, result) Then

@@ -8,6 +8,8 @@ Imports System.Reflection
 ''' </summary>
 Public Module Hilfen
 
+    Private ReadOnly offeneAntworten As New List(Of Timer)
+
     Public Function StandardwertePfad() As String
         Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Zenlelin_Software_Entwicklung\Kalkulation", "Standardwerte.txt")
     End Function
@@ -56,8 +58,17 @@ Public Module Hilfen
                 Next
             End Sub
         timer.Start()
+        offeneAntworten.Add(timer)
         Return gesehen
     End Function
+
+    ''' <summary>
+    ''' Withdraws the answers that no dialog took, where a test expects no dialog.
+    ''' </summary>
+    Public Sub AntwortenBeenden()
+        offeneAntworten.ForEach(Sub(t) t.Stop())
+        offeneAntworten.Clear()
+    End Sub
 
     Private Function AlleControls(c As Control) As List(Of Control)
         Dim liste As New List(Of Control) From {c}

@@ -4,11 +4,11 @@ Public Class KalkulationTests
         Return wert.ToString("N2")
     End Function
 
-    Private Shared Sub MaterialEingeben(form As Form1, kaufpreis As String)
+    Private Shared Sub MaterialEingeben(form As Form1, kaufpreis As String, Optional skonto As String = "2")
         form.txtMaterialText.Text = "Eiche"
         form.txtEinkaufspreis.Text = kaufpreis
         form.txtErhaltenerRabatt.Text = "10"
-        form.txtErhaltenerSkonto.Text = "2"
+        form.txtErhaltenerSkonto.Text = skonto
         form.txtBezugsspesen.Text = "5"
         form.btMaterial_Eingabe.PerformClick()
     End Sub
@@ -64,6 +64,11 @@ Public Class KalkulationTests
             form.btMaterial_DGV_Löschen.PerformClick()
             Assert.Equal(N2(195.69D), form.txtEinstandswert.Text)
             Assert.Equal(1, form.DataGridView1_Einkaufskalkulation.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+
+            ' Skonto is taken from the price after Rabatt: 9.73 of 97.29 is 10 %.
+            MaterialEingeben(form, "100", "10")
+            KlickeZeile(form.DataGridView1_Einkaufskalkulation, 0)
+            Assert.Equal("10", form.txtErhaltenerSkonto.Text)
         End Using
     End Sub
 
@@ -83,6 +88,16 @@ Public Class KalkulationTests
             Assert.Equal(N2(157.62D), form.txtRabattierterNettoPreisZuschlag.Text)
             Assert.Equal(N2(165.5D), form.txtListenpreis.Text)
             Assert.Equal(N2(178.91D), form.txtBruttoVerkaufspreis.Text)
+
+            ' An empty Skonto counts as 0 %: 154.53 * 1.02 = 157.62; * 1.10 = 173.38.
+            form.txtSkontoZuschlag.Text = ""
+            Assert.Equal(N2(173.38D), form.txtVerkaufspreis_inkl_MwSt.Text)
+            ErsterArbeiterEingeben(form, "Zuschnitt", "2")
+            Assert.Equal(N2(376.53D), form.txtNettoVerkaufswert.Text)
+
+            Dim feld As New TextBox()
+            TextBoxHelper.SetzeDecimal(feld, 1234.5D)
+            Assert.Equal(1234.5D, TextBoxHelper.LeseDecimal(feld))
         End Using
     End Sub
 

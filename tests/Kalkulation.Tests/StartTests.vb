@@ -23,6 +23,16 @@ Public Class StartTests
                 Assert.Equal(0D.ToString("N2"), summe.Text)
             Next
         End Using
+
+        ' A default rate that is no number leaves its box empty; the rest still loads.
+        File.WriteAllLines(StandardwertePfad(), File.ReadAllLines(StandardwertePfad()).Select(Function(z) z.Replace("Schreiner_Berufsarbeiter=111", "Schreiner_Berufsarbeiter=abc")))
+        Dim meldungen = Antworte("OK")
+        Using form = NeuesHauptfenster(standardwerteBehalten:=True)
+            AntwortenBeenden()
+            Assert.Empty(meldungen)
+            Assert.Equal("", form.txtStdAnsatz.Text)
+            Assert.Equal(9, form.ComboBox1_Fahrzeuge_Spesen.Items.Count)
+        End Using
     End Sub
 
     <Fact>

@@ -1,7 +1,13 @@
+Imports System.Globalization
+
 Public Class WordTests
 
-    <Fact>
-    Public Sub Speichern_und_Word_Importieren_bringen_die_Vorkalkulation_zurueck()
+    <Theory>
+    <InlineData("")>
+    <InlineData("de-DE")>
+    Public Sub Speichern_und_Word_Importieren_bringen_die_Vorkalkulation_zurueck(kultur As String)
+        Dim bisher = CultureInfo.CurrentCulture
+        CultureInfo.CurrentCulture = New CultureInfo(kultur)
         Dim datei = Path.Combine(Path.GetTempPath(), "Vorkalkulation_Muster_Küche.docx")
         If File.Exists(datei) Then File.Delete(datei)
         Using form = NeuesHauptfenster()
@@ -21,8 +27,10 @@ Public Class WordTests
             form.ComboBox1_Fahrzeuge_Spesen.SelectedItem = "PKW_pro_Km"
             form.txtAnzahl.Text = "30"
             form.btEingabe_Fahrzeuge_Spesen.PerformClick()
+            form.txtGemeinkostenZuschlag.Text = 12.5D.ToString()
+            form.txtRabattZuschlag.Text = 2.5D.ToString()
 
-            Dim summen = {form.txtEinstandswert, form.txtNettoerlös, form.txtArbeitskostenTotal, form.txtTotalStd, form.txtNettoVerkaufswert, form.txtRabattierterNettoPreisZuschlag, form.txtListenpreis, form.txtBruttoVerkaufspreis}
+            Dim summen = {form.txtVerkaufspreisexlMwSt, form.txtEinstandswert, form.txtNettoerlös, form.txtArbeitskostenTotal, form.txtTotalStd, form.txtNettoVerkaufswert, form.txtRabattierterNettoPreisZuschlag, form.txtListenpreis, form.txtBruttoVerkaufspreis}
             Dim vorher = summen.Select(Function(t) t.Text).ToArray()
 
             Antworte("Save", datei)
@@ -31,18 +39,24 @@ Public Class WordTests
             Assert.Equal("", form.txt_Name.Text)
             Assert.Equal(0D.ToString("N2"), form.txtBruttoVerkaufspreis.Text)
 
+            ' An empty MwSt counts as 0 %.
+            form.txtMwStZuschlag.Text = ""
             Antworte("Open", datei)
+            Dim meldungen = Antworte("OK")
             form.WordImportierenToolStripMenuItem.PerformClick()
+            AntwortenBeenden()
+            Assert.Empty(meldungen)
             Assert.Equal("Muster", form.txt_Name.Text)
             Assert.Equal("Küche", form.txt_Objekt.Text)
             Dim material = DirectCast(form.DataGridView1_Einkaufskalkulation.DataSource, DataTable)
             Dim aufwand = DirectCast(form.DataGridView1_Arbeitsaufwand.DataSource, DataTable)
             Assert.Equal({"Platte 50", "Platte 100"}, material.Rows.Cast(Of DataRow).Select(Function(r) r("Material").ToString()).ToArray())
             Assert.Equal({"PKW_pro_Km", "_", "_"}, aufwand.Rows.Cast(Of DataRow).Select(Function(r) r("Fahrz./Spesen").ToString()).ToArray())
-            Assert.Equal("50", form.txtGemeinkostenZuschlag.Text.Split("."c)(0))
+            Assert.Equal(12.5D.ToString("N2"), form.txtGemeinkostenZuschlag.Text)
             Assert.Equal(vorher, summen.Select(Function(t) t.Text).ToArray())
         End Using
         File.Delete(datei)
+        CultureInfo.CurrentCulture = bisher
     End Sub
 
     <Fact>
