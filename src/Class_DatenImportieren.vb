@@ -29,10 +29,6 @@ Public Class Class_DatenImportieren
             ' there are fewer tables, the caller's tables stay as they were passed in.
             If wordDoc.Tables.Count >= 2 Then
                 dtAufwand = LeseTabelle(wordDoc.Tables(2))
-                Dim reversedTable As DataTable = dtAufwand.Clone()
-                For i As Integer = dtAufwand.Rows.Count - 1 To 0 Step -1
-                    reversedTable.ImportRow(dtAufwand.Rows(i))
-                Next
             End If
 
 

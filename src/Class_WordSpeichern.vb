@@ -120,14 +120,13 @@ Public Class Class_WordSpeichern
                 ' --- Tabs und Text für "Arbeitsaufwand" ---
                 Dim arbeitsaufwandParagraph As Paragraph = doc.Paragraphs.Add()
                 Dim arbeitsaufwandRange As Range = arbeitsaufwandParagraph.Range
-                Dim pageWidth2 As Single = doc.PageSetup.PageWidth - doc.PageSetup.LeftMargin - doc.PageSetup.RightMargin
 
                 ' Setze Tabs: Einer in der Mitte und einer am Ende des Seite
                 arbeitsaufwandParagraph.TabStops.ClearAll()
                 ' The text below holds one tab. Skonto lands at the first of these stops that lies
                 ' beyond the preceding text.
-                arbeitsaufwandParagraph.TabStops.Add(Position:=pageWidth2 / 2, Alignment:=WdTabAlignment.wdAlignTabLeft)
-                arbeitsaufwandParagraph.TabStops.Add(Position:=pageWidth2, Alignment:=WdTabAlignment.wdAlignTabRight)
+                arbeitsaufwandParagraph.TabStops.Add(Position:=pageWidth / 2, Alignment:=WdTabAlignment.wdAlignTabLeft)
+                arbeitsaufwandParagraph.TabStops.Add(Position:=pageWidth, Alignment:=WdTabAlignment.wdAlignTabRight)
 
                 ' Füge den Text für Arbeitsaufwand und Verkaufspreis hinzu
                 arbeitsaufwandRange.Text = $"Material Verkaufspreis exkl. MwSt.: {VerkaufspreisexlMwSt}" & $"  " & $"Rabatt Zuschlag: '{RabattZuschlag}'%" & vbTab & $"Skonto Zuschlag: '{SkontoZuschlag}'%"

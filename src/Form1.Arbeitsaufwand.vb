@@ -336,10 +336,9 @@ Partial Public Class Form1
             ' Sicherstellen, dass nur Klicks auf gültige Zeilen verarbeitet werden
             If e.RowIndex < 0 Then Exit Sub
             ' Zeilenindex in DataTable-Index umrechnen (Sortierung potenziell invertiert)
-            Dim GPVRow As Integer = e.RowIndex
             ' Inverts the grid index because the grid shows dtAufwand in reverse order. With 5
             ' rows, grid row 1 maps to dtAufwand row 3.
-            Dim OriginalIndex As Integer = dtAufwand.Rows.Count - 1 - GPVRow
+            Dim OriginalIndex As Integer = dtAufwand.Rows.Count - 1 - e.RowIndex
             ' Stops when the index falls outside dtAufwand, for example on the grid's empty
             ' new-row line, which maps to -1.
             If OriginalIndex < 0 OrElse OriginalIndex >= dtAufwand.Rows.Count Then Exit Sub
