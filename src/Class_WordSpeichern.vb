@@ -320,8 +320,8 @@ Public Class Class_WordSpeichern
             End With
 
             ' Linie
-            Dim lineParagraph2 As Paragraph = doc.Paragraphs.Add()
-            With lineParagraph2.Range
+            Dim lineParagraph As Paragraph = doc.Paragraphs.Add()
+            With lineParagraph.Range
                 .Borders(WdBorderType.wdBorderBottom).LineStyle = WdLineStyle.wdLineStyleSingle
                 .InsertParagraphAfter()
             End With
@@ -370,32 +370,32 @@ Public Class Class_WordSpeichern
             paragraphAll.InsertParagraphAfter()
 
             ' Zeile: Nettokredit Verkaufspreis exkl. MwSt.
-            Dim paragraph1 As Paragraph = doc.Paragraphs.Add()
-            paragraph1.Range.Font.Name = "Arial"
-            paragraph1.Range.Font.Size = 10
-            paragraph1.Range.Font.Bold = 0
-            paragraph1.Range.Font.Underline = WdUnderline.wdUnderlineNone
-            paragraph1.Range.Text = $"Nettokredit Verkaufspreis exkl. MwSt.:{vbTab}{rabattierterNettoPreisZuschlag}{vbTab}{vbTab}Skonto Zuschlag:{vbTab}{sZuschlagGesammt}% {skontoZuschlagGesammt} CHF"
+            Dim nettokreditParagraph As Paragraph = doc.Paragraphs.Add()
+            nettokreditParagraph.Range.Font.Name = "Arial"
+            nettokreditParagraph.Range.Font.Size = 10
+            nettokreditParagraph.Range.Font.Bold = 0
+            nettokreditParagraph.Range.Font.Underline = WdUnderline.wdUnderlineNone
+            nettokreditParagraph.Range.Text = $"Nettokredit Verkaufspreis exkl. MwSt.:{vbTab}{rabattierterNettoPreisZuschlag}{vbTab}{vbTab}Skonto Zuschlag:{vbTab}{sZuschlagGesammt}% {skontoZuschlagGesammt} CHF"
             ' Suche den Betrag des Listenpreises und formatiere ihn fett und unterstrichen:
             Dim searchListen As String = listenpreis    ' z. B. "1971,05 CHF"
-            Dim idxListen As Integer = paragraph1.Range.Text.IndexOf(searchListen)
+            Dim idxListen As Integer = nettokreditParagraph.Range.Text.IndexOf(searchListen)
             If idxListen >= 0 Then
-                Dim listenRange As Range = paragraph1.Range.Duplicate
-                listenRange.Start = paragraph1.Range.Start + idxListen
+                Dim listenRange As Range = nettokreditParagraph.Range.Duplicate
+                listenRange.Start = nettokreditParagraph.Range.Start + idxListen
                 listenRange.End = listenRange.Start + searchListen.Length
                 listenRange.Font.Bold = 1
                 listenRange.Font.Underline = WdUnderline.wdUnderlineSingle
             End If
-            paragraph1.Range.InsertParagraphAfter()
+            nettokreditParagraph.Range.InsertParagraphAfter()
 
             ' Zeile: Bruttokredit Verkaufspreis exkl. MwSt.
-            Dim paragraph2 As Paragraph = doc.Paragraphs.Add()
-            paragraph2.Range.Font.Name = "Arial"
-            paragraph2.Range.Font.Size = 10
-            paragraph2.Range.Font.Bold = 0
-            paragraph2.Range.Font.Underline = WdUnderline.wdUnderlineNone
-            paragraph2.Range.Text = $"Bruttokredit Verkaufspreis exkl. MwSt.:{vbTab}{listenpreis}{vbTab}{vbTab}Rabatt Zuschlag:{vbTab}{rZuschlagGesammt}% {rabattZuschlagGesammt} CHF"
-            paragraph2.Range.InsertParagraphAfter()
+            Dim bruttokreditParagraph As Paragraph = doc.Paragraphs.Add()
+            bruttokreditParagraph.Range.Font.Name = "Arial"
+            bruttokreditParagraph.Range.Font.Size = 10
+            bruttokreditParagraph.Range.Font.Bold = 0
+            bruttokreditParagraph.Range.Font.Underline = WdUnderline.wdUnderlineNone
+            bruttokreditParagraph.Range.Text = $"Bruttokredit Verkaufspreis exkl. MwSt.:{vbTab}{listenpreis}{vbTab}{vbTab}Rabatt Zuschlag:{vbTab}{rZuschlagGesammt}% {rabattZuschlagGesammt} CHF"
+            bruttokreditParagraph.Range.InsertParagraphAfter()
 
             ' Zeile: Bruttoverkaufspreis inkl. MwSt.
             Dim paragraphLast As Range = doc.Paragraphs.Add().Range

@@ -580,14 +580,14 @@ Partial Public Class Form1
         dtKalkulation.Rows.Add(NeuberechnungMaterial.ToDataRow(dtKalkulation))
 
         DataGridView1_Einkaufskalkulation.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
-        Dim hartEingabeReversed As DataTable = dtKalkulation.Clone() ' Erstellt eine Kopie der Struktur von dtKalkulation in einer neuen Tabelle namens hartEingabeReversed
+        Dim dtReversed As DataTable = dtKalkulation.Clone() ' Erstellt eine Kopie der Struktur von dtKalkulation in einer neuen Tabelle namens dtReversed
 
-        ' Durchlaufen von dtKalkulation rückwärts und Kopieren jeder Zeile in hartEingabeReversed
+        ' Durchlaufen von dtKalkulation rückwärts und Kopieren jeder Zeile in dtReversed
         For i As Integer = dtKalkulation.Rows.Count - 1 To 0 Step -1 ' Schleife durch die Zeilen von dtKalkulation von hinten nach vorne
-            hartEingabeReversed.ImportRow(dtKalkulation.Rows(i)) ' Kopiert die aktuelle Zeile von dtKalkulation in hartEingabeReversed
+            dtReversed.ImportRow(dtKalkulation.Rows(i)) ' Kopiert die aktuelle Zeile von dtKalkulation in dtReversed
         Next
 
-        DataGridView1_Einkaufskalkulation.DataSource = hartEingabeReversed
+        DataGridView1_Einkaufskalkulation.DataSource = dtReversed
 
         ' The fields are cleared only after the row has been added, because the calculator above
         ' reads their text first.
